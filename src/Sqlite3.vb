@@ -33,7 +33,7 @@ Public Class Sqlite3
                 emailList = New ArrayList
                 Using conn = Open(), cmd = conn.CreateCommand()
                     cmd.CommandText = "SELECT subject, fromaddr, toaddr, emaildate, emailcc, emailbcc, emailbodytext " &
-                                      "FROM email ORDER BY emaildate DESC, id DESC"
+                                      "FROM email ORDER BY emaildate DESC, id"
                     Using reader = cmd.ExecuteReader()
                         While reader.Read()
                             emailList.Add(New EmailInfo With {.subject = reader.GetString(0), .fromaddr = reader.GetString(1),

@@ -33,6 +33,11 @@ Module FormDriver
         Return text
     End Function
 
+    Sub DeleteStore()
+        Microsoft.Data.Sqlite.SqliteConnection.ClearAllPools()
+        System.IO.File.Delete(Sqlite3.DbFile)
+    End Sub
+
     Sub WaitFor(condition As Func(Of Boolean))
         Dim clock = Diagnostics.Stopwatch.StartNew()
         Do Until condition()
