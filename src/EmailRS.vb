@@ -6,7 +6,7 @@ Imports MimeKit.Utils
 
 ' Sends encrypted text as mail over SMTP, and receives marked mail over POP3 into the store.
 Module EmailRS
-    Public ReadOnly CryEmailMark As String = "*<迈普尔加密邮件>*"
+    Private Const CryEmailMark As String = "*<迈普尔加密邮件>*"
 
     Public LastREmailTime As DateTime = DateTime.MinValue
     Public isAllReceive As Boolean = False

@@ -6,9 +6,9 @@
 # certificate for localhost that Mono trusts. Run as root; running it twice does no harm.
 set -e
 export DEBIAN_FRONTEND=noninteractive
-if ! command -v postfix >/dev/null || ! command -v dovecot >/dev/null || ! command -v cert-sync >/dev/null; then
+if ! command -v postfix >/dev/null || ! command -v dovecot >/dev/null || ! command -v cert-sync >/dev/null || ! command -v pgrep >/dev/null; then
     echo "postfix postfix/main_mailer_type select No configuration" | debconf-set-selections
-    apt-get install -y postfix dovecot-pop3d ca-certificates-mono openssl
+    apt-get install -y postfix dovecot-pop3d ca-certificates-mono openssl procps
 fi
 conf=/etc/lorvotro-mail
 mkdir -p $conf /var/mail/vhosts

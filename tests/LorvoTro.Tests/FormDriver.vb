@@ -16,6 +16,12 @@ Module FormDriver
         Return form
     End Function
 
+    ' Behind the licence: the test itself shows the button.
+    Sub Unlock(button As Button)
+        button.Visible = True
+        button.Enabled = True
+    End Sub
+
     ' Runs the action; the message box it shows is read and answered. Gives its text, "" when none.
     Function ReadBox(action As Action, Optional answer As DialogResult = DialogResult.OK) As String
         Dim text As String = ""

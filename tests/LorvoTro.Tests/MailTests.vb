@@ -51,8 +51,7 @@ Public Class MailTests
     Public Sub SendEncryptedMailOverSslAndPlainReachesRecipient()
         EmptyMailbox("bob")
         Using form = SendForm("alice-pass")
-            form.email_send_btn.Visible = True
-            form.email_send_btn.Enabled = True
+            Unlock(form.email_send_btn)
             Assert.StartsWith("邮件发送成功，邮件主题为：" & Mark, ReadBox(AddressOf form.email_send_btn.PerformClick))
             form.send_is_ssl_cb.Checked = False
             ReadBox(AddressOf form.email_send_btn.PerformClick)
@@ -68,8 +67,7 @@ Public Class MailTests
     Public Sub SendReplyIsMarkedAsReply()
         EmptyMailbox("bob")
         Using form = SendForm("alice-pass")
-            form.reply_send_email_btn.Visible = True
-            form.reply_send_email_btn.Enabled = True
+            Unlock(form.reply_send_email_btn)
             ReadBox(AddressOf form.reply_send_email_btn.PerformClick)
             Assert.StartsWith("回复:" & Mark, Mailbox("bob", 1).Single().Subject)
         End Using
@@ -78,8 +76,7 @@ Public Class MailTests
     <Fact>
     Public Sub SendWithWrongPasswordOrMissingFieldShowsMessage()
         Using form = SendForm("wrong-pass")
-            form.email_send_btn.Visible = True
-            form.email_send_btn.Enabled = True
+            Unlock(form.email_send_btn)
             Assert.Equal("邮件发送失败，请检查邮箱配置！", ReadBox(AddressOf form.email_send_btn.PerformClick))
             form.rmailaddr_txtbox.Text = ""
             Assert.Equal("请输入收件邮箱", ReadBox(AddressOf form.email_send_btn.PerformClick))
@@ -178,8 +175,7 @@ Public Class MailTests
             Assert.Equal("第一封", form.remail_txtbox.Text)
             Assert.Equal(kept, CType(New Sqlite3(True).EmailDbContent.Cast(Of Sqlite3.EmailInfo).Single(), Sqlite3.EmailInfo).subject)
 
-            form.reply_email_btn.Visible = True
-            form.reply_email_btn.Enabled = True
+            Unlock(form.reply_email_btn)
             form.reply_email_btn.PerformClick()
             Assert.Same(form.text_encry_tp, form.maintcl.SelectedTab)
             Assert.Equal("bob", form.sendmailqian_txtbox.Text)

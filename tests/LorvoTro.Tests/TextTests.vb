@@ -1,10 +1,4 @@
 Public Class TextTests
-    ' Behind the licence: the test itself shows the button.
-    Private Sub Unlock(button As Button)
-        button.Visible = True
-        button.Enabled = True
-    End Sub
-
     <Fact>
     Public Sub EncryptThenDecryptGivesTextBack()
         Using form = NewForm()
