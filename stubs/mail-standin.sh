@@ -6,9 +6,9 @@
 # certificate for localhost that Mono trusts. Run as root; running it twice does no harm.
 set -e
 export DEBIAN_FRONTEND=noninteractive
-if ! command -v postfix >/dev/null || ! command -v dovecot >/dev/null || ! command -v cert-sync >/dev/null || ! command -v pgrep >/dev/null; then
+if ! command -v postfix >/dev/null || ! command -v dovecot >/dev/null || ! command -v cert-sync >/dev/null ; then
     echo "postfix postfix/main_mailer_type select No configuration" | debconf-set-selections
-    apt-get install -y postfix dovecot-pop3d ca-certificates-mono openssl procps
+    apt-get install -y postfix dovecot-pop3d ca-certificates-mono openssl
 fi
 conf=/etc/lorvotro-mail
 mkdir -p $conf /var/mail/vhosts
@@ -62,7 +62,9 @@ service auth {
 }
 CONF
 # the daemons keep no standard streams, so that a pipe on this script ends with it
-(if pgrep -x dovecot >/dev/null; then dovecot -c $conf/dovecot.conf reload; else dovecot -c $conf/dovecot.conf; fi
+# (a dovecot that its package may have started with the default configuration is stopped first)
+(dovecot stop || true
+ if kill -0 "$(cat /run/lorvotro-dovecot/master.pid)"; then dovecot -c $conf/dovecot.conf reload; else dovecot -c $conf/dovecot.conf; fi
  if postfix status >/dev/null 2>&1; then postfix reload; else postfix start; fi) </dev/null >/dev/null 2>&1
 for port in 25 587 110 995; do
     for i in $(seq 50); do (echo >/dev/tcp/127.0.0.1/$port) 2>/dev/null && break; sleep 0.2; done
