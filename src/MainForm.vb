@@ -434,7 +434,7 @@ Public Class MainForm
                     e.Cancel = False
                     Exit Sub
                 Else
-                    worker.ReportProgress(EmailRS.NowReceiveEmailId)
+                    worker.ReportProgress(EmailRS.NowReceiveEmailId, EmailRS.NowEmailSubject)
                 End If
             End If
         Next
@@ -444,12 +444,13 @@ Public Class MainForm
             working_pb.Maximum = EmailRS.NowReceiveEmailCount
         End If
         working_pb.Value = e.ProgressPercentage
-        email_subject_txtbox.Text = EmailRS.NowEmailSubject
-        If EmailRS.NowEmailSubject.IndexOf("*<迈普尔加密邮件>*") <> -1 Then
+        Dim subject As String = e.UserState
+        email_subject_txtbox.Text = subject
+        If subject.IndexOf("*<迈普尔加密邮件>*") <> -1 Then
             If EmailRS.isAllReceive Then
-                remail_list_lbx.Items.Add(EmailRS.NowEmailSubject)
+                remail_list_lbx.Items.Add(subject)
             Else
-                remail_list_lbx.Items.Insert(EmailRS.NowReceiveEmailId - 1, EmailRS.NowEmailSubject)
+                remail_list_lbx.Items.Insert(e.ProgressPercentage - 1, subject)
             End If
         End If
         working_lb.Text = "邮件收取中:" & e.ProgressPercentage & "/" & EmailRS.NowReceiveEmailCount & "加密邮件数量:" & EmailRS.NowCryEmailCount
@@ -652,11 +653,11 @@ Public Class MainForm
         Dim h As String = ""
         h = Trim(cry_r_email__hou_txtbox.Text)
         If email_type_cmb.SelectedIndex = 1 And automake_remail_chb.Checked Then
-            email_sever_txtbox.Text = "smtp.exmail.qq.com"
+            email_sever_txtbox.Text = "pop.exmail.qq.com"
         ElseIf email_type_cmb.SelectedIndex = 0 And automake_remail_chb.Checked Then
-            email_sever_txtbox.Text = "smtp.qq.com"
+            email_sever_txtbox.Text = "pop.qq.com"
         ElseIf h.Length > 0 And automake_remail_chb.Checked Then
-            email_sever_txtbox.Text = "smtp." & h
+            email_sever_txtbox.Text = "pop." & h
         Else
             email_sever_txtbox.Text = ""
         End If
@@ -666,7 +667,7 @@ Public Class MainForm
         Dim h As String = ""
         h = Trim(cry_r_email__hou_txtbox.Text)
         If h.Length > 0 And automake_remail_chb.Checked Then
-            email_sever_txtbox.Text = "smtp." & h
+            email_sever_txtbox.Text = "pop." & h
         End If
         If automake_remail_chb.Checked Then
             email_type_cmb.Enabled = True
@@ -679,7 +680,7 @@ Public Class MainForm
         Dim h As String = ""
         h = Trim(cry_r_email__hou_txtbox.Text)
         If h.Length > 0 And automake_remail_chb.Checked Then
-            email_sever_txtbox.Text = "smtp." & h
+            email_sever_txtbox.Text = "pop." & h
             If h = "qq.com" Then
                 email_type_cmb.SelectedIndex = 0
             Else

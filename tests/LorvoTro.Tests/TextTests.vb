@@ -72,14 +72,14 @@ Public Class TextTests
             form.maintcl.SelectedTab = form.ReceiveEmail_tp
             form.cry_r_email__hou_txtbox.Text = "qq.com"
             Assert.Equal(0, form.email_type_cmb.SelectedIndex)
-            Assert.Equal("smtp.qq.com", form.email_sever_txtbox.Text)
+            Assert.Equal("pop.qq.com", form.email_sever_txtbox.Text)
             form.email_type_cmb.SelectedIndex = 1
-            Assert.Equal("smtp.exmail.qq.com", form.email_sever_txtbox.Text)
+            Assert.Equal("pop.exmail.qq.com", form.email_sever_txtbox.Text)
             form.automake_remail_chb.Checked = False
             Assert.False(form.email_type_cmb.Enabled)
             form.cry_r_email__hou_txtbox.Text = "example.com"
             form.automake_remail_chb.Checked = True
-            Assert.Equal("smtp.example.com", form.email_sever_txtbox.Text)
+            Assert.Equal("pop.example.com", form.email_sever_txtbox.Text)
         End Using
     End Sub
 
