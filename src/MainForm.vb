@@ -93,7 +93,7 @@ Public Class MainForm
         Dim q As String = ""
         Dim h As String = ""
         Dim rMail As String = ""
-        Dim smptServer As String = ""
+        Dim smtpServer As String = ""
         Dim sendMailPwd As String = ""
         q = Trim(sendmailqian_txtbox.Text)
         h = Trim(sendmailhou_txtbox.Text)
@@ -108,8 +108,8 @@ Public Class MainForm
             MsgBox("请输入收件邮箱", , "提示")
             Exit Sub
         End If
-        smptServer = sendmailserver_txtbox.Text
-        If smptServer.Length <= 0 Then
+        smtpServer = sendmailserver_txtbox.Text
+        If smtpServer.Length <= 0 Then
             MsgBox("请输入发件邮箱smtp服务器", , "提示")
             Exit Sub
         End If
@@ -126,11 +126,11 @@ Public Class MainForm
             encrypt_btn.Focus()
             Exit Sub
         End If
-        Dim isSendOk As String = EmailRS.SendEmailMessage(smptServer, sendMail, rMail, sendMailPwd, resTxt, isReply, isSsl)
-        If isSendOk <> "error" Then
+        Dim sendResult As String = EmailRS.SendEmailMessage(smtpServer, sendMail, rMail, sendMailPwd, resTxt, isReply, isSsl)
+        If sendResult <> "error" Then
             working_pb.PerformStep()
             worked_result_lb.Text = "完成"
-            MsgBox("邮件发送成功，邮件主题为：" & isSendOk)
+            MsgBox("邮件发送成功，邮件主题为：" & sendResult)
         Else
             MsgBox("邮件发送失败，请检查邮箱配置！")
         End If
