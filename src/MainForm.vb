@@ -362,7 +362,7 @@ Public Class MainForm
         worked_result_lb.Text = ""
     End Sub
     Private Sub receive_email_btn_Click(sender As Object, e As EventArgs) Handles receive_email_btn.Click
-        emailDbSqlite.IsFefresh = True
+        emailDbSqlite.IsRefresh = True
         Dim is_ssl As Boolean = is_ssl_cbx.Checked
         Dim port As Integer = 110
         If is_ssl Then
@@ -502,7 +502,7 @@ Public Class MainForm
             If IsNothing(emailDbSqlite) Then
                 emailDbSqlite = New Sqlite3(True)
             End If
-            emailDbSqlite.IsFefresh = True
+            emailDbSqlite.IsRefresh = True
             Dim tmplist As ArrayList = emailDbSqlite.EmailDbContent
             clearEmailList()
             For Each item In tmplist
@@ -511,12 +511,12 @@ Public Class MainForm
             Next
             isReadEmailDb = True
             EmailRS.LastREmailTime = emailDbSqlite.LastREmailTime
-            emailDbSqlite.IsFefresh = False
+            emailDbSqlite.IsRefresh = False
         End If
     End Sub
 
     Private Sub receive_all_email_btn_Click(sender As Object, e As EventArgs) Handles receive_all_email_btn.Click
-        emailDbSqlite.IsFefresh = True
+        emailDbSqlite.IsRefresh = True
         Dim is_ssl As Boolean = is_ssl_cbx.Checked
         Dim port As Integer = 110
         If is_ssl Then
@@ -585,8 +585,8 @@ Public Class MainForm
             decry_result_lb.Text = ""
             remail_txtbox.Text = ""
             email_sct_txtbox.Text = ""
-            If emailDbSqlite.IsFefresh Then
-                emailDbSqlite.IsFefresh = False
+            If emailDbSqlite.IsRefresh Then
+                emailDbSqlite.IsRefresh = False
             End If
             Dim ei As Sqlite3.EmailInfo = EmailRS.getEmailMemInfo(emailDbSqlite.EmailDbContent, remail_list_lbx.SelectedIndex)
 
@@ -689,8 +689,8 @@ Public Class MainForm
         End If
     End Sub
     Private Sub reply_email_btn_Click(sender As Object, e As EventArgs) Handles reply_email_btn.Click
-        If emailDbSqlite.IsFefresh Then
-            emailDbSqlite.IsFefresh = False
+        If emailDbSqlite.IsRefresh Then
+            emailDbSqlite.IsRefresh = False
         End If
         If remail_list_lbx.SelectedIndex >= 0 Then
             Dim ei As Sqlite3.EmailInfo = EmailRS.getEmailMemInfo(emailDbSqlite.EmailDbContent, remail_list_lbx.SelectedIndex)

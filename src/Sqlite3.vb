@@ -17,7 +17,7 @@ Public Class Sqlite3
     Private emailList As ArrayList = Nothing
 
     ' While True, EmailDbContent reads the store again; otherwise it gives the list it read last.
-    Public Property IsFefresh As Boolean = False
+    Public Property IsRefresh As Boolean = False
 
     Public Sub New(isCreateTable As Boolean)
         If isCreateTable Then
@@ -29,7 +29,7 @@ Public Class Sqlite3
     ' Newest first, as the list box shows them.
     Public ReadOnly Property EmailDbContent As ArrayList
         Get
-            If IsFefresh Or emailList Is Nothing Then
+            If IsRefresh Or emailList Is Nothing Then
                 emailList = New ArrayList
                 Using conn = Open(), cmd = conn.CreateCommand()
                     cmd.CommandText = "SELECT subject, fromaddr, toaddr, emaildate, emailcc, emailbcc, emailbodytext " &

@@ -111,7 +111,7 @@ Public Class MailTests
         Assert.True(db.AddEmail(New Sqlite3.EmailInfo With {.subject = "a", .emaildate = "2026-03-01 08:00:00"}))
         Assert.False(db.AddEmail(New Sqlite3.EmailInfo With {.subject = "a", .emaildate = "2026-03-01 08:00:00"}))
         Assert.Empty(db.EmailDbContent)
-        db.IsFefresh = True
+        db.IsRefresh = True
         Assert.Single(db.EmailDbContent)
     End Sub
 
