@@ -574,7 +574,7 @@ Public Class MainForm
 
     Private Sub delete_email_btn_Click(sender As Object, e As EventArgs) Handles delete_email_btn.Click
         If remail_list_lbx.SelectedIndex >= 0 Then
-            If MsgBox("您确认删除该邮件吗?" & Chr(13) & Chr(10) & "邮件主题为:" & remail_list_lbx.SelectedItem.ToString, MsgBoxStyle.YesNo, "提示") = MsgBoxResult.Yes Then
+            If MsgBox("您确认删除该邮件吗?" & vbCrLf & "邮件主题为:" & remail_list_lbx.SelectedItem.ToString, MsgBoxStyle.YesNo, "提示") = MsgBoxResult.Yes Then
                 EmailRS.DelEmail(emailDbSqlite, remail_list_lbx.SelectedItem.ToString)
                 remail_list_lbx.Items.RemoveAt(remail_list_lbx.SelectedIndex)
             End If
@@ -591,10 +591,10 @@ Public Class MainForm
             Dim ei As Sqlite3.EmailInfo = EmailRS.getEmailMemInfo(emailDbSqlite.EmailDbContent, remail_list_lbx.SelectedIndex)
 
             email_subject_txtbox.Text = ""
-            email_subject_txtbox.Text &= "邮件主题:" & ei.subject & Chr(13) & Chr(10)
-            email_subject_txtbox.Text &= "发件人:" & ei.fromaddr & "     收件人:" & ei.toaddr & Chr(13) & Chr(10)
-            email_subject_txtbox.Text &= "时间:" & ei.emaildate & Chr(13) & Chr(10)
-            email_subject_txtbox.Text &= "抄送:" & ei.emailcc & Chr(13) & Chr(10) & "密送:" & ei.emailbcc & Chr(13) & Chr(10)
+            email_subject_txtbox.Text &= "邮件主题:" & ei.subject & vbCrLf
+            email_subject_txtbox.Text &= "发件人:" & ei.fromaddr & "     收件人:" & ei.toaddr & vbCrLf
+            email_subject_txtbox.Text &= "时间:" & ei.emaildate & vbCrLf
+            email_subject_txtbox.Text &= "抄送:" & ei.emailcc & vbCrLf & "密送:" & ei.emailbcc & vbCrLf
 
             email_sct_txtbox.Text = ei.emailbodytext
 
@@ -716,7 +716,7 @@ Public Class MainForm
                     End If
                     passwd_txtbox.Text = email_pwd_txtbox.Text
                     sendMailPwd_txtbox.Text = r_email_pwd_txtbox.Text
-                    mess_txtbox.Text = "您好，邮件已经收到，您在邮件中写到:" & Chr(13) & Chr(10) & remail_txtbox.Text
+                    mess_txtbox.Text = "您好，邮件已经收到，您在邮件中写到:" & vbCrLf & remail_txtbox.Text
                     send_is_ssl_cb.Checked = is_ssl_cbx.Checked
                     sendemailaddrtype_cbx.SelectedIndex = email_type_cmb.SelectedIndex
                     maintcl.SelectedIndex = 0
