@@ -505,8 +505,7 @@ Public Class MainForm
             emailDbSqlite.IsRefresh = True
             Dim tmplist As ArrayList = emailDbSqlite.EmailDbContent
             clearEmailList()
-            For Each item In tmplist
-                Dim email_item As Sqlite3.EmailInfo = CType(item, Sqlite3.EmailInfo)
+            For Each email_item As Sqlite3.EmailInfo In tmplist
                 remail_list_lbx.Items.Add(email_item.subject)
             Next
             isReadEmailDb = True
