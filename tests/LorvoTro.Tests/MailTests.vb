@@ -174,7 +174,7 @@ Public Class MailTests
             Assert.Equal({kept}, form.remail_list_lbx.Items.Cast(Of String))
             form.remail_list_lbx.SelectedIndex = 0
             Assert.Equal("第一封", form.remail_txtbox.Text)
-            Assert.Equal(kept, CType(New Sqlite3(True).EmailDbContent.Cast(Of Sqlite3.EmailInfo).Single(), Sqlite3.EmailInfo).subject)
+            Assert.Equal(kept, New Sqlite3(True).EmailDbContent.Cast(Of Sqlite3.EmailInfo).Single().subject)
 
             Unlock(form.reply_email_btn)
             form.reply_email_btn.PerformClick()
